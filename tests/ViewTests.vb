@@ -1,5 +1,3 @@
-Imports System.Text.RegularExpressions
-
 <Collection("site")>
 Public Class ViewTests
 
