@@ -114,9 +114,7 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
                 Return CStr(ew_Session("Travel_System_Centralized_Message"))
             End Get
             Set(ByVal v As String)
-                Dim _Message As String = Convert.ToString(ew_Session("Travel_System_Centralized_Message"))
-                ew_AddMessage(_Message, v)
-                ew_Session("Travel_System_Centralized_Message") = _Message
+                KeepMessage("Travel_System_Centralized_Message", v)
             End Set
         End Property
 
@@ -125,9 +123,7 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
                 Return CStr(ew_Session("Travel_System_Centralized_Failure_Message"))
             End Get
             Set(ByVal v As String)
-                Dim _FailureMessage As String = Convert.ToString(ew_Session("Travel_System_Centralized_Failure_Message"))
-                ew_AddMessage(_FailureMessage, v)
-                ew_Session("Travel_System_Centralized_Failure_Message") = _FailureMessage
+                KeepMessage("Travel_System_Centralized_Failure_Message", v)
             End Set
         End Property
 
@@ -136,11 +132,16 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
                 Return CStr(ew_Session("Travel_System_Centralized_Success_Message"))
             End Get
             Set(ByVal v As String)
-                Dim _SuccessMessage As String = Convert.ToString(ew_Session("Travel_System_Centralized_Success_Message"))
-                ew_AddMessage(_SuccessMessage, v)
-                ew_Session("Travel_System_Centralized_Success_Message") = _SuccessMessage
+                KeepMessage("Travel_System_Centralized_Success_Message", v)
             End Set
         End Property
+
+        ' Add v to the message kept in session under key
+        Private Shared Sub KeepMessage(ByVal key As String, ByVal v As String)
+            Dim msg As String = Convert.ToString(ew_Session(key))
+            ew_AddMessage(msg, v)
+            ew_Session(key) = msg
+        End Sub
     End Class
 
     ''' <summary>
