@@ -89,7 +89,6 @@ Public Class cindex
     End Property
 
     Public Sub ShowMessage()
-        Dim sMsg As String
         Dim sMessage As String = Message
         ' Message_Showing takes the text by reference and can rewrite it. If it leaves the text
         ' empty, nothing is written and the stored message stays in session.
@@ -109,10 +108,10 @@ Public Class cindex
             ew_Session("Travel_System_Centralized_Success_Message") = "" ' Clear message in Session
         End If
 
-        sMsg = FailureMessage
-        Message_Showing(sMsg, "failure")
-        If ew_NotEmpty(sMsg) Then
-            ew_Write("<p class=""ewErrorMessage"">" & sMsg & "</p>")
+        Dim sFailureMessage As String = FailureMessage
+        Message_Showing(sFailureMessage, "failure")
+        If ew_NotEmpty(sFailureMessage) Then
+            ew_Write("<p class=""ewErrorMessage"">" & sFailureMessage & "</p>")
             ew_Session("Travel_System_Centralized_Failure_Message") = "" ' Clear message in Session
         End If
     End Sub
