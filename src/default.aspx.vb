@@ -121,8 +121,7 @@ Public Class cindex
         Get
             ' Ends in "?" so callers can append query pairs directly, e.g. "default.aspx?" &
             ' "cmd=reset".
-            Dim sUrl As String = ew_CurrentPage() & "?"
-            Return sUrl
+            Return ew_CurrentPage() & "?"
         End Get
     End Property
 
