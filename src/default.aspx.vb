@@ -171,7 +171,7 @@ Public Class cindex
 #End Region
 
     '
-    ' Page Main
+    ' Page_Init
     '
     Public Sub Page_Init()
 
