@@ -268,7 +268,7 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
         ' "print" for the printer-friendly view, empty for the normal one
         Public ReadOnly Property Export As String
             Get
-                Return Convert.ToString(HttpContext.Current.Request.QueryString("export"))
+                Return HttpContext.Current.Request.QueryString("export")
             End Get
         End Property
 
